@@ -2,50 +2,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' These arrays are Object typed and declared without bounds. Each one is Nothing until it is
-    ''' sized, and Button1_Click clears all of them.
-    ''' </summary>
-    Dim name_day(), day_short(), Days(), nameperiod(), Period(), periodshort(), periodstart(), periodend(), nama_mapel(), mapelshort(), namashort(), kelas(), nama_guru(),
-        kelasshort(), teacher_color() As Object
-    ''' <summary>
-    ''' The numbered and gabung variants are separate arrays, each with its own length. Every one
-    ''' must be sized before Button1_Click, and each is cleared using its own Length rather than a
-    ''' shared count.
-    ''' </summary>
-    Dim lesson_id(), lesson_kelas_id(), lesson_mapel_id(), lesson_period_percard(), lesson_period_perweek(), lesson_teacher_id(), lesson_teacher_id_team1(),
-    lesson_teacher_id_team2(),
-    lesson_teacher_id_team3(), lesson_teacher_id_team4(), lesson_teacher_id_team5(), lesson_room_id(), lesson_room_id1(), lesson_room_id2(), lesson_room_id3(),
-    lesson_room_id4(),
-    lesson_room_id5(),
-    lesson_kelas_id1(), lesson_kelas_id2(), lesson_kelas_id3(), lesson_kelas_id4(), lesson_kelas_id5(), lesson_kelas(), lesson_kelas_nourut(), lesson_kelas1(),
-    lesson_kelas_nourut1(),
-    lesson_kelas2(), lesson_kelas_nourut2(), lesson_kelas3(), lesson_kelas_nourut3(), lesson_kelas4(), lesson_kelas_nourut4(), lesson_kelas5(),
-    lesson_kelas_nourut5(),
-    lesson_kelas_gabung(), lesson_kelas_nourut_gabung(), lesson_mapel(), lesson_teacher(), lesson_teacher_team1(), lesson_teacher_team2(),
-    lesson_teacher_team3(),
-    lesson_teacher_team4(), lesson_teacher_team5(), lesson_teacher_gabung(), lesson_teacher_short(), lesson_teacher_short_team1(),
-    lesson_teacher_short_team2(),
-    lesson_teacher_short_team3(), lesson_teacher_short_team4(), lesson_teacher_short_team5(), lesson_teacher_short_gabung(),
-    lesson_teacher_color(), lesson_mapel_short(),
-    lesson_room(), lesson_mapel_short1(), lesson_room1(), lesson_mapel_short2(), lesson_room2(), lesson_mapel_short3(), lesson_room3(), lesson_mapel_short4(),
-    lesson_room4(),
-    lesson_mapel_short5(), lesson_room5(), lesson_mapel_short_gabung(), lesson_room_gabung(), lesson_teacher_short_team(), lesson_room_split_id1() As Object
-
-    ''' <summary>
-    ''' Per-card arrays follow the same precondition: each must hold bounds before Button1_Click
-    ''' clears it.
-    ''' </summary>
-    Dim card_lesson_id(), card_room_id(), card_room_id2(), card_days_biner(), card_Period(), card_room1(), card_room2(), card_room3(), card_room4(), card_room5(),
-        card_room_gabung(), card_days(),
-   card_mapel(), card_mapel_short(), card_urut_kelas(), card_kelas1(), card_urut_kelas1(), card_kelas2(), card_urut_kelas2(), card_kelas3(), card_urut_kelas3(),
-   card_kelas4(),
-   card_urut_kelas4(), card_kelas5(), card_urut_kelas5(), card_kelas_gabung(), card_teacher(), card_teacher_team1(), card_teacher_team2(), card_teacher_team3(),
-   card_teacher_team4(), card_teacher_team5(), card_teacher_gabung(), card_teacher_color(), card_teacher_short(), card_teacher_short_team1(),
-   card_teacher_short_team2(),
-   card_teacher_short_team3(), card_teacher_short_team4(), card_teacher_short_team5(), card_teacher_short_gabung(), card_day_name(), card_day_urut(),
-   card_mapel_gabung() As Object
-
-    ''' <summary>
     ''' Resets everything an earlier run loaded, then builds the schedule again. Array.Clear sets
     ''' each element to Nothing but keeps every array's length and bounds. The sizes from the
     ''' previous load stay in place unless something resizes the arrays.

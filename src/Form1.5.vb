@@ -1579,5 +1579,10 @@ labelpengakhiranberhasil:
 
     End Sub
 
+    ' Beri garis: draws the lines, a continuous border on every cell of the range.
+    Private Sub beri_garis(ByVal oRng As Range)
+        oRng.Borders.LineStyle = XlLineStyle.xlContinuous
+    End Sub
+
 
 End Class

@@ -329,4 +329,329 @@ Partial Public Class Form1
         End Try
     End Sub
 
+    'Required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OpenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SettingToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ZeroPeriodToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UnCheckZeroPeriodToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RegistrationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.GetFullVersionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RegritationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HowToUseToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AboutMeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.Button4 = New System.Windows.Forms.Button()
+        Me.Button6 = New System.Windows.Forms.Button()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox2 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox3 = New System.Windows.Forms.CheckBox()
+        Me.CheckBox4 = New System.Windows.Forms.CheckBox()
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton()
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton()
+        Me.RadioButton3 = New System.Windows.Forms.RadioButton()
+        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.RichTextBox1 = New System.Windows.Forms.RichTextBox()
+        Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
+        Me.ProgressBar2 = New System.Windows.Forms.ProgressBar()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.MenuStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'MenuStrip1
+        '
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.SettingToolStripMenuItem, Me.RegistrationToolStripMenuItem, Me.HelpToolStripMenuItem})
+        Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.MenuStrip1.Name = "MenuStrip1"
+        Me.MenuStrip1.Size = New System.Drawing.Size(820, 24)
+        Me.MenuStrip1.TabIndex = 0
+        '
+        'FileToolStripMenuItem
+        '
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenToolStripMenuItem, Me.ExitToolStripMenuItem})
+        Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
+        Me.FileToolStripMenuItem.Text = "File"
+        '
+        'OpenToolStripMenuItem
+        '
+        Me.OpenToolStripMenuItem.Name = "OpenToolStripMenuItem"
+        Me.OpenToolStripMenuItem.Text = "Open"
+        '
+        'ExitToolStripMenuItem
+        '
+        Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
+        Me.ExitToolStripMenuItem.Text = "Exit"
+        '
+        'SettingToolStripMenuItem
+        '
+        Me.SettingToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ZeroPeriodToolStripMenuItem, Me.UnCheckZeroPeriodToolStripMenuItem})
+        Me.SettingToolStripMenuItem.Name = "SettingToolStripMenuItem"
+        Me.SettingToolStripMenuItem.Text = "Setting"
+        '
+        'ZeroPeriodToolStripMenuItem
+        '
+        Me.ZeroPeriodToolStripMenuItem.Name = "ZeroPeriodToolStripMenuItem"
+        Me.ZeroPeriodToolStripMenuItem.Text = "Zero Period"
+        '
+        'UnCheckZeroPeriodToolStripMenuItem
+        '
+        Me.UnCheckZeroPeriodToolStripMenuItem.Name = "UnCheckZeroPeriodToolStripMenuItem"
+        Me.UnCheckZeroPeriodToolStripMenuItem.Text = "UnCheck Zero Period"
+        '
+        'RegistrationToolStripMenuItem
+        '
+        Me.RegistrationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetFullVersionToolStripMenuItem, Me.RegritationToolStripMenuItem})
+        Me.RegistrationToolStripMenuItem.Name = "RegistrationToolStripMenuItem"
+        Me.RegistrationToolStripMenuItem.Text = "Registration"
+        '
+        'GetFullVersionToolStripMenuItem
+        '
+        Me.GetFullVersionToolStripMenuItem.Name = "GetFullVersionToolStripMenuItem"
+        Me.GetFullVersionToolStripMenuItem.Text = "Get Full Version"
+        '
+        'RegritationToolStripMenuItem
+        '
+        Me.RegritationToolStripMenuItem.Name = "RegritationToolStripMenuItem"
+        Me.RegritationToolStripMenuItem.Text = "Registration"
+        '
+        'HelpToolStripMenuItem
+        '
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HowToUseToolStripMenuItem, Me.AboutMeToolStripMenuItem})
+        Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
+        Me.HelpToolStripMenuItem.Text = "Help"
+        '
+        'HowToUseToolStripMenuItem
+        '
+        Me.HowToUseToolStripMenuItem.Name = "HowToUseToolStripMenuItem"
+        Me.HowToUseToolStripMenuItem.Text = "How to use"
+        '
+        'AboutMeToolStripMenuItem
+        '
+        Me.AboutMeToolStripMenuItem.Name = "AboutMeToolStripMenuItem"
+        Me.AboutMeToolStripMenuItem.Text = "About me"
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(12, 36)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(130, 28)
+        Me.Button1.TabIndex = 1
+        Me.Button1.Text = "Load !"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(12, 70)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(130, 28)
+        Me.Button2.TabIndex = 2
+        Me.Button2.Text = "Convert"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(12, 104)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(130, 28)
+        Me.Button3.TabIndex = 3
+        Me.Button3.Text = "Exit"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'Button4
+        '
+        Me.Button4.Location = New System.Drawing.Point(12, 138)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(130, 28)
+        Me.Button4.TabIndex = 4
+        Me.Button4.Text = "Registration"
+        Me.Button4.UseVisualStyleBackColor = True
+        '
+        'Button6
+        '
+        Me.Button6.Location = New System.Drawing.Point(12, 172)
+        Me.Button6.Name = "Button6"
+        Me.Button6.Size = New System.Drawing.Size(130, 28)
+        Me.Button6.TabIndex = 5
+        Me.Button6.Text = "How to use"
+        Me.Button6.UseVisualStyleBackColor = True
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.Location = New System.Drawing.Point(12, 214)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(250, 20)
+        Me.CheckBox1.TabIndex = 6
+        Me.CheckBox1.Text = "Zero period"
+        Me.CheckBox1.UseVisualStyleBackColor = True
+        '
+        'CheckBox2
+        '
+        Me.CheckBox2.Location = New System.Drawing.Point(12, 236)
+        Me.CheckBox2.Name = "CheckBox2"
+        Me.CheckBox2.Size = New System.Drawing.Size(250, 20)
+        Me.CheckBox2.TabIndex = 7
+        Me.CheckBox2.Text = "Colour"
+        Me.CheckBox2.UseVisualStyleBackColor = True
+        '
+        'CheckBox3
+        '
+        Me.CheckBox3.Location = New System.Drawing.Point(12, 258)
+        Me.CheckBox3.Name = "CheckBox3"
+        Me.CheckBox3.Size = New System.Drawing.Size(250, 20)
+        Me.CheckBox3.TabIndex = 8
+        Me.CheckBox3.Text = "Schedule with spaces"
+        Me.CheckBox3.UseVisualStyleBackColor = True
+        '
+        'CheckBox4
+        '
+        Me.CheckBox4.Location = New System.Drawing.Point(12, 280)
+        Me.CheckBox4.Name = "CheckBox4"
+        Me.CheckBox4.Size = New System.Drawing.Size(250, 20)
+        Me.CheckBox4.TabIndex = 9
+        Me.CheckBox4.Text = "Full teacher names"
+        Me.CheckBox4.UseVisualStyleBackColor = True
+        '
+        'RadioButton1
+        '
+        Me.RadioButton1.Location = New System.Drawing.Point(12, 312)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Size = New System.Drawing.Size(250, 20)
+        Me.RadioButton1.TabIndex = 10
+        Me.RadioButton1.Text = "Fast mode"
+        Me.RadioButton1.UseVisualStyleBackColor = True
+        '
+        'RadioButton2
+        '
+        Me.RadioButton2.Location = New System.Drawing.Point(12, 334)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Size = New System.Drawing.Size(250, 20)
+        Me.RadioButton2.TabIndex = 11
+        Me.RadioButton2.Text = "Without teacher pocket schedule"
+        Me.RadioButton2.UseVisualStyleBackColor = True
+        '
+        'RadioButton3
+        '
+        Me.RadioButton3.Location = New System.Drawing.Point(12, 356)
+        Me.RadioButton3.Name = "RadioButton3"
+        Me.RadioButton3.Size = New System.Drawing.Size(250, 20)
+        Me.RadioButton3.TabIndex = 12
+        Me.RadioButton3.Text = "Without teacher-subject pocket schedule"
+        Me.RadioButton3.UseVisualStyleBackColor = True
+        '
+        'TextBox1
+        '
+        Me.TextBox1.Location = New System.Drawing.Point(12, 392)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(250, 20)
+        Me.TextBox1.TabIndex = 13
+        Me.TextBox1.ReadOnly = True
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(12, 420)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(250, 18)
+        Me.Label8.TabIndex = 14
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(12, 442)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(250, 36)
+        Me.Label7.TabIndex = 15
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(12, 486)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(250, 18)
+        Me.Label2.TabIndex = 16
+        Me.Label2.Text = "Get full version"
+        Me.Label2.Cursor = System.Windows.Forms.Cursors.Hand
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(12, 508)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(250, 18)
+        Me.Label1.TabIndex = 17
+        Me.Label1.Text = "timetable-blog.example"
+        Me.Label1.Cursor = System.Windows.Forms.Cursors.Hand
+        '
+        'RichTextBox1
+        '
+        Me.RichTextBox1.Location = New System.Drawing.Point(276, 36)
+        Me.RichTextBox1.Name = "RichTextBox1"
+        Me.RichTextBox1.Size = New System.Drawing.Size(532, 420)
+        Me.RichTextBox1.TabIndex = 18
+        '
+        'ProgressBar1
+        '
+        Me.ProgressBar1.Location = New System.Drawing.Point(276, 464)
+        Me.ProgressBar1.Name = "ProgressBar1"
+        Me.ProgressBar1.Size = New System.Drawing.Size(532, 20)
+        Me.ProgressBar1.TabIndex = 19
+        '
+        'ProgressBar2
+        '
+        Me.ProgressBar2.Location = New System.Drawing.Point(276, 490)
+        Me.ProgressBar2.Name = "ProgressBar2"
+        Me.ProgressBar2.Size = New System.Drawing.Size(532, 10)
+        Me.ProgressBar2.TabIndex = 20
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(276, 508)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(200, 18)
+        Me.Label3.TabIndex = 21
+        Me.Label3.Text = "0 %"
+        '
+        'Form1
+        '
+        Me.ClientSize = New System.Drawing.Size(820, 540)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.ProgressBar2)
+        Me.Controls.Add(Me.ProgressBar1)
+        Me.Controls.Add(Me.RichTextBox1)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.TextBox1)
+        Me.Controls.Add(Me.RadioButton3)
+        Me.Controls.Add(Me.RadioButton2)
+        Me.Controls.Add(Me.RadioButton1)
+        Me.Controls.Add(Me.CheckBox4)
+        Me.Controls.Add(Me.CheckBox3)
+        Me.Controls.Add(Me.CheckBox2)
+        Me.Controls.Add(Me.CheckBox1)
+        Me.Controls.Add(Me.Button6)
+        Me.Controls.Add(Me.Button4)
+        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.MenuStrip1)
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.Name = "Form1"
+        Me.Text = "Timetable XML to Excel"
+        Me.MenuStrip1.ResumeLayout(False)
+        Me.MenuStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
 End Class
