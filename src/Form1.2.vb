@@ -140,4 +140,11 @@ Partial Public Class Form1
 
     End Sub
 
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+
+        susun_jadwal()
+
+    End Sub
+
 End Class
