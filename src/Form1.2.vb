@@ -147,4 +147,53 @@ Partial Public Class Form1
 
     End Sub
 
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click, Button3.Click
+
+        Me.Close()
+
+    End Sub
+
+
+    Private Sub ZeroPeriodToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZeroPeriodToolStripMenuItem.Click
+
+        CheckBox1.Checked = True
+
+    End Sub
+
+
+    Private Sub UnCheckZeroPeriodToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnCheckZeroPeriodToolStripMenuItem.Click
+
+        CheckBox1.Checked = False
+
+    End Sub
+
+
+    Private Sub GetFullVersionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetFullVersionToolStripMenuItem.Click, Label2.Click
+
+        Process.Start(webAddress)
+
+    End Sub
+
+
+    Private Sub AboutMeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutMeToolStripMenuItem.Click, Label1.Click
+
+        Process.Start(webAddress2)
+
+    End Sub
+
+
+    Private Sub RegritationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegritationToolStripMenuItem.Click, Button4.Click, Label8.Click
+
+        Process.Start(webAddress3)
+
+    End Sub
+
+
+    Private Sub HowToUseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HowToUseToolStripMenuItem.Click, Button6.Click
+
+        Process.Start(webAddress4)
+
+    End Sub
+
 End Class
