@@ -209,11 +209,11 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Range
-        Private ReadOnly sheet As Worksheet
+        Friend ReadOnly Sheet As Worksheet
         Friend ReadOnly Row1, Column1, Row2, Column2 As Integer
 
         Friend Sub New(ByVal sheet As Worksheet, ByVal row1 As Integer, ByVal column1 As Integer, ByVal row2 As Integer, ByVal column2 As Integer)
-            Me.sheet = sheet
+            Me.Sheet = sheet
             Me.Row1 = row1
             Me.Column1 = column1
             Me.Row2 = row2
@@ -224,7 +224,7 @@ Namespace Microsoft.Office.Interop.Excel
         Default Public Property Item(ByVal RowIndex As Object, ByVal ColumnIndex As Object) As Object
             Get
                 Dim row As Integer = Row1 + CInt(RowIndex) - 1, column As Integer = Column1 + CInt(ColumnIndex) - 1
-                Return New Range(sheet, row, column, row, column)
+                Return New Range(Sheet, row, column, row, column)
             End Get
             Set(ByVal value As Object)
                 Item(RowIndex, ColumnIndex).Value = value
@@ -235,20 +235,20 @@ Namespace Microsoft.Office.Interop.Excel
         ' as both reach; any other value goes into every cell.
         Public Property Value As Object
             Get
-                Return sheet.GetValue(Row1, Column1)
+                Return Sheet.GetValue(Row1, Column1)
             End Get
             Set(ByVal value As Object)
                 Dim grid As Array = TryCast(value, Array)
                 If grid IsNot Nothing AndAlso grid.Rank = 2 Then
                     For r As Integer = 0 To Math.Min(Row2 - Row1, grid.GetLength(0) - 1)
                         For c As Integer = 0 To Math.Min(Column2 - Column1, grid.GetLength(1) - 1)
-                            sheet.SetValue(Row1 + r, Column1 + c, grid.GetValue(grid.GetLowerBound(0) + r, grid.GetLowerBound(1) + c))
+                            Sheet.SetValue(Row1 + r, Column1 + c, grid.GetValue(grid.GetLowerBound(0) + r, grid.GetLowerBound(1) + c))
                         Next
                     Next
                 Else
                     For r As Integer = Row1 To Row2
                         For c As Integer = Column1 To Column2
-                            sheet.SetValue(r, c, value)
+                            Sheet.SetValue(r, c, value)
                         Next
                     Next
                 End If
@@ -257,7 +257,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Interior As Interior
             Get
-                Return New Interior(Me, sheet)
+                Return New Interior(Me)
             End Get
         End Property
 
@@ -280,22 +280,20 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Interior
         Private ReadOnly area As Range
-        Private ReadOnly sheet As Worksheet
 
-        Friend Sub New(ByVal area As Range, ByVal sheet As Worksheet)
+        Friend Sub New(ByVal area As Range)
             Me.area = area
-            Me.sheet = sheet
         End Sub
 
         ' A number, or a string such as "&H3C2B1A" that converts to one; reads the first cell.
         Public Property Color As Object
             Get
-                Return sheet.GetColour(area.Row1, area.Column1)
+                Return area.Sheet.GetColour(area.Row1, area.Column1)
             End Get
             Set(ByVal value As Object)
                 For r As Integer = area.Row1 To area.Row2
                     For c As Integer = area.Column1 To area.Column2
-                        sheet.SetColour(r, c, CLng(value))
+                        area.Sheet.SetColour(r, c, CLng(value))
                     Next
                 Next
             End Set
