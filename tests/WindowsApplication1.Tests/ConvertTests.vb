@@ -1,10 +1,10 @@
 Public Class ConvertTests
     Inherits FormTest
 
-    ' Loads the file with the options that the action sets, then clicks Convert.
-    Private Shared Function Converted(ByVal setOptions As Action(Of Form1), Optional ByVal file As String = Nothing) As Form1
+    ' Loads the file with the options that the action sets, if any, then clicks Convert.
+    Private Shared Function Converted(Optional ByVal setOptions As Action(Of Form1) = Nothing, Optional ByVal file As String = Nothing) As Form1
         Dim form As Form1 = StartMainForm()
-        setOptions(form)
+        If setOptions IsNot Nothing Then setOptions(form)
         OpenFile(form, If(file, Sample))
         form.Button2.PerformClick()
         Return form
@@ -17,8 +17,7 @@ Public Class ConvertTests
 
     <Fact>
     Public Sub ConvertWritesTheSchedulesAndShowsForm2()
-        Dim form As Form1 = Converted(Sub(f)
-                                      End Sub)
+        Dim form As Form1 = Converted()
 
         Assert.Equal("AS", Sheet(form, "Theacher Schedule ").Cells(7, 3).Value)
         Assert.Equal("AS:BJ", Sheet(form, "Theacher Schedule ").Cells(8, 8).Value)
@@ -76,8 +75,7 @@ Public Class ConvertTests
 
     <Fact>
     Public Sub AFailingConversionShowsFormError1()
-        Dim form As Form1 = Converted(Sub(f)
-                                      End Sub, SampleWith("days=""100"" period=""1""", "days=""100"" period=""first"""))
+        Dim form As Form1 = Converted(file:=SampleWith("days=""100"" period=""1""", "days=""100"" period=""first"""))
 
         Assert.True(Application.OpenForms.OfType(Of FormError1)().Any())
         Assert.False(Application.OpenForms.OfType(Of Form2)().Any())
