@@ -619,7 +619,7 @@ Partial Public Class Form1
                     ' slots. Teachers with identical names therefore share each other's cards.
                     If nama_guru(i) = card_teacher_team1(j) Or nama_guru(i) = card_teacher_team2(j) Or nama_guru(i) = card_teacher_team3(j) Or nama_guru(i) = card_teacher_team4(j) Or nama_guru(i) = card_teacher_team5(j) Then
                         sellhari = ((card_day_urut(j) * maks_period) + 1) - maks_period
-                        If zero_period = 1 Then selljamke = sellhari + card_Period(j) + 3
+                        If zero_period = 1 Then selljamke = sellhari + card_Period(j) + 1
                         ' With zero_period = 0, a card for period p of day d lands in column (d -
                         ' 1) * maks_period + p + 4, under header period p. For example, with 8
                         ' periods, day 2, period 3 goes to column 15.
@@ -1139,7 +1139,7 @@ Partial Public Class Form1
             oXL.UserControl = True
             oSheet.Name = "Teach-Subj-Room HOR"
 
-            oSheet.Range("A1", "ea5000").Value = f
+            oSheet.Range("A1", "ea499").Value = f
             oSheet.Cells(2, 1).Value = "Teach-Subj-Room"
             If garisnya = 1 Then
                 oRng = oSheet.range(oSheet.Cells(4, 1), oSheet.Cells(((banyak_kelas) * 2) + 6, 1 + (banyak_hari * maks_period) - (maks_period - 1)))
@@ -1215,7 +1215,7 @@ Partial Public Class Form1
                     ' Each class block is maks_period + 10 rows tall. c is advanced before use, so
                     ' the first block starts at row maks_period + 10. Rows relative to c: c - 1 is
                     ' the title, c the class name, c + 2 the day names, c + 3 the column heads,
-                    ' and period i is at row i + 2 + c.
+                    ' and period i is at row i + 3 + c.
                     c = (maks_period + 10) + c
                     k((c - 1), 4) = " Class Schedule "
                     k(c, 4) = " Class  : " & kelas(ir)
@@ -1226,43 +1226,43 @@ Partial Public Class Form1
                         k(c + 2, (i + 4)) = name_day(i + 2)
                     Next
                     For i = 1 To maks_period
-                        If zero_period = 1 Then oSheet.Cells(i + 3 + c, 4) = periodstart(i - 1) & " - " & periodend(i - 1)
-                        If zero_period = 0 Then oSheet.Cells(i + 3 + c, 4) = periodstart(i - 1) & " - " & periodend(i - 1)
-                        If zero_period = 1 Then k(i + 2 + c, 2) = (i - 1)
-                        If zero_period = 0 Then k(i + 2 + c, 2) = i
-                        If zero_period = 1 Then k(i + 2 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
-                        If zero_period = 0 Then k(i + 2 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 1 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 0 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 1 Then k(i + 3 + c, 2) = (i - 1)
+                        If zero_period = 0 Then k(i + 3 + c, 2) = i
+                        If zero_period = 1 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 0 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
                     Next
                     For i = 0 To banyak_card - 1
                         If card_urut_kelas1(i) = ir + 1 Then
                             If zero_period = 1 Then selljamke = card_Period(i) + 1
                             If zero_period = 0 Then selljamke = card_Period(i)
-                            ' A card for day d and period p goes to row p + 2 + c (one more when
+                            ' A card for day d and period p goes to row p + 3 + c (one more when
                             ' zero_period = 1) and column d + 3, so day 1 sits under name_day(2)
                             ' in column 4. When two cards share a slot, the later class-slot pass
                             ' overwrites the earlier.
-                            k(selljamke + 2 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                     For i = 0 To banyak_card - 1
                         If card_urut_kelas2(i) = ir + 1 Then
                             If zero_period = 1 Then selljamke = card_Period(i) + 1
                             If zero_period = 0 Then selljamke = card_Period(i)
-                            k(selljamke + 2 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                     For i = 0 To banyak_card - 1
                         If card_urut_kelas3(i) = ir + 1 Then
                             If zero_period = 1 Then selljamke = card_Period(i) + 1
                             If zero_period = 0 Then selljamke = card_Period(i)
-                            k(selljamke + 2 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                     For i = 0 To banyak_card - 1
-                        If card_urut_kelas4(i) = ir + 1 Then
+                        If card_urut_kelas4(i) = ir + 1 Or card_urut_kelas5(i) = ir + 1 Then
                             If zero_period = 1 Then selljamke = card_Period(i) + 1
                             If zero_period = 0 Then selljamke = card_Period(i)
-                            k(selljamke + 2 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                 Next
@@ -1517,7 +1517,7 @@ Partial Public Class Form1
             oXL.UserControl = True
             oSheet.Name = "Teacher Schedule HOR"
 
-            oSheet.Range("A1", "ea1000").Value = n
+            oSheet.Range("A1", "ea499").Value = n
             If garisnya = 1 Then
                 oRng = oSheet.range(oSheet.Cells(4, 1), oSheet.Cells((banyak_kelas * 2) + 6, 1 + (banyak_hari * maks_period) - (maks_period - 1)))
                 beri_garis(oRng)

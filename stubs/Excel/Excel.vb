@@ -1,10 +1,11 @@
 ' Stand-in for Microsoft Excel, the host program that the converter drives through
 ' CreateObject("Excel.Application"). Excel is not rebuilt: this assembly holds only the members
-' that the converter calls, with Excel's enum values. It keeps each sheet's cell values and
-' interior colours (Interior.Color, read as Excel reads colours, 0xBBGGRR); the other formatting
-' calls are accepted and have no effect. It has no window: Excel keeps its workbooks open after
-' the program ends, so when the process exits each workbook is saved as BookN.html (Book1 first)
-' in the current folder, one table per sheet in tab order.
+' that the converter calls, with Excel's enum values. It keeps each sheet's cell values (#N/A
+' where a range is larger than the array written to it) and interior colours (Interior.Color,
+' read as Excel reads colours, 0xBBGGRR); the other formatting calls are accepted and have no
+' effect. It has no window: Excel keeps its workbooks open after the program ends, so when the
+' process exits each workbook is saved as BookN.html (Book1 first) in the current folder, one
+' table per sheet in tab order.
 Namespace Microsoft.Office.Interop.Excel
 
     Public Enum Constants
@@ -231,8 +232,8 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        ' Reads the first cell. A 2-D array is written from its lower bounds into the cells as far
-        ' as both reach; any other value goes into every cell.
+        ' Reads the first cell. A 2-D array is written from its lower bounds into the cells, and as
+        ' in Excel the cells past the array's edge get #N/A; any other value goes into every cell.
         Public Property Value As Object
             Get
                 Return Sheet.GetValue(Row1, Column1)
@@ -240,9 +241,11 @@ Namespace Microsoft.Office.Interop.Excel
             Set(ByVal value As Object)
                 Dim grid As Array = TryCast(value, Array)
                 If grid IsNot Nothing AndAlso grid.Rank = 2 Then
-                    For r As Integer = 0 To Math.Min(Row2 - Row1, grid.GetLength(0) - 1)
-                        For c As Integer = 0 To Math.Min(Column2 - Column1, grid.GetLength(1) - 1)
-                            Sheet.SetValue(Row1 + r, Column1 + c, grid.GetValue(grid.GetLowerBound(0) + r, grid.GetLowerBound(1) + c))
+                    For r As Integer = 0 To Row2 - Row1
+                        For c As Integer = 0 To Column2 - Column1
+                            Dim cell As Object = "#N/A"
+                            If r < grid.GetLength(0) AndAlso c < grid.GetLength(1) Then cell = grid.GetValue(grid.GetLowerBound(0) + r, grid.GetLowerBound(1) + c)
+                            Sheet.SetValue(Row1 + r, Column1 + c, cell)
                         Next
                     Next
                 Else

@@ -23,6 +23,9 @@ Public Class ConvertTests
         Assert.Equal("AS:BJ", Sheet(form, "Theacher Schedule ").Cells(8, 8).Value)
         Assert.Equal("MA", Sheet(form, "Schedule Subject Hor ").Cells(7, 3).Value)
         Assert.Equal(16777215L, Sheet(form, "Theacher Schedule ").Cells(7, 3).Interior.Color)
+        Assert.Equal("Teacher", Sheet(form, "teacher-Subject-Room VERT").Cells(21, 4).Value)
+        Assert.Null(Sheet(form, "Teach-Subj-Room HOR").Cells(502, 1).Value)
+        Assert.Null(Sheet(form, "Teacher Schedule HOR").Cells(502, 1).Value)
         Assert.Equal(100, form.ProgressBar1.Value)
         Assert.True(Application.OpenForms.OfType(Of Form2)().Any())
     End Sub
@@ -55,6 +58,14 @@ Public Class ConvertTests
 
         Assert.Null(Sheet(form, "Theacher Schedule ").Cells(7, 3).Value)
         Assert.Equal("AS", Sheet(form, "Theacher Schedule ").Cells(7, 4).Value)
+        Assert.Equal("'7A", Sheet(form, "Teacher name Schedule ").Cells(7, 6).Value)
+    End Sub
+
+    <Fact>
+    Public Sub ClassScheduleShowsALessonInEachOfItsFiveClasses()
+        Dim form As Form1 = Converted(file:=SampleWith("classids=""CLAS000000000002"" subjectid", "classids=""CLAS000000000003,CLAS000000000004,CLAS000000000005,CLAS000000000001,CLAS000000000002"" subjectid"))
+
+        Assert.Equal("Mathematics", Sheet(form, "Class Schedule ").Cells(33, 7).Value)
     End Sub
 
     <Theory>
