@@ -15,9 +15,9 @@ Partial Public Class Form1
         ' strProcessorId keeps whatever value it held before.
         Dim searcher As New System.Management.ManagementObjectSearcher(New System.Management.SelectQuery("Win32_processor"))
         For Each oReturn As System.Management.ManagementObject In searcher.Get()
-            ' If a processor reports no processorId, the indexer gives Nothing and ToString throws
-            ' here.
-            strProcessorId = oReturn("processorId").ToString()
+            ' If a processor reports no processorId, the indexer gives Nothing, which
+            ' Convert.ToString turns into an empty id.
+            strProcessorId = Convert.ToString(oReturn("processorId"))
         Next
         ' TEXTBOX or other ui control change
         TextBox1.Text = strProcessorId
@@ -40,16 +40,19 @@ Partial Public Class Form1
         ' ReadToEnd keeps any trailing line break in the file, and that break then appears in the
         ' label text built from it.
         prosesid = readerc.ReadToEnd()
+        readerc.Close()
 
         Dim reader4 As StreamReader
         reader4 = New StreamReader(Application.StartupPath + "\school.es")
         schoolc = reader4.ReadToEnd()
+        reader4.Close()
 
 
         ' baca file nama your id 
         Dim reader5 As StreamReader
         reader5 = New StreamReader(Application.StartupPath + "\yourid.es")
         yourid = reader5.ReadToEnd()
+        reader5.Close()
 
 
         ' yourid is shown exactly as read, with no trimming or checks. An empty file gives just

@@ -42,10 +42,10 @@ Partial Public Class Form1
         Catch e As Exception
             Console.WriteLine("Error :" & e.Message)
             RichTextBox1.Text = "    error !" & vbCrLf
-            RichTextBox1.Text = "    ____________________________" & vbCrLf
-            RichTextBox1.Text = "    " & vbCrLf
-            RichTextBox1.Text = "    eRROR ON file !" & vbCrLf
-            RichTextBox1.Text = " File XML NOT FOUND  !" & vbCrLf
+            RichTextBox1.Text += "    ____________________________" & vbCrLf
+            RichTextBox1.Text += "    " & vbCrLf
+            RichTextBox1.Text += "    eRROR ON file !" & vbCrLf
+            RichTextBox1.Text += " File XML NOT FOUND  !" & vbCrLf
             RichTextBox1.Text += " SCHEDULE *.roz must exported to XML on aSc Timetables !" & vbCrLf
             RichTextBox1.Text += " " & vbCrLf
             RichTextBox1.Text += " Do :" & vbCrLf
@@ -278,7 +278,7 @@ Partial Public Class Form1
         banyak_lesson = lesson_node.Count
         isi_text += "  " & vbCrLf
         isi_text += " L E S S O N   : " & vbCrLf
-        isi_text += lesson_node.Count - 1 & " lesson : " & vbCrLf
+        isi_text += lesson_node.Count & " lesson : " & vbCrLf
         For o = 0 To lesson_node.Count - 1
 
             lesson_id(o) = lesson_node(o).Attributes.GetNamedItem("id").Value

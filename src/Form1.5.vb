@@ -251,6 +251,7 @@ Partial Public Class Form1
             ' Legend lists hold 20 entries per block. When ad reaches 21 it restarts at 1 and
             ' kolom moves 6 columns right. With 45 teachers, entries 1 to 20 fill one block, 21 to
             ' 40 the next block 6 columns further, and 41 to 45 start a third.
+            kolom = 0
             ad = 0
             For i = 0 To banyak_guru - 1
 
@@ -523,7 +524,7 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                JadwalGuruMapel(banyak_kelas + 7, 1) = "List Of Subject"
+                JadwalGuruMapel(banyak_kelas + 7, 1) = "List Of Teacher"
                 JadwalGuruMapel(ad + banyak_kelas + 7, kolom + 1) = namashort(i)
                 JadwalGuruMapel(ad + banyak_kelas + 7, kolom + 2) = nama_guru(i)
             Next
@@ -589,7 +590,7 @@ Partial Public Class Form1
 
             ' On this sheet cells are set directly rather than from an array. Teacher i is in row
             ' i + 7, and day i's periods start at column i * maks_period + 5.
-            For i = 0 To banyak_guru
+            For i = 0 To banyak_guru - 1
                 oSheet.Cells(i + 7, 2).Value = i + 1
                 oSheet.Cells(i + 7, 3).Value = namashort(i)
                 oSheet.Cells(i + 7, 4).Value = nama_guru(i)
@@ -1475,8 +1476,8 @@ Partial Public Class Form1
                     oSheet.Range(oSheet.Cells(2 + syclass - 15, 3), oSheet.Cells(3 + syclass - 15, 3)).Merge()
                     oSheet.Range(oSheet.Cells(2 + syclass - 15, 4), oSheet.Cells(3 + syclass - 15, 4)).Merge()
                     oSheet.Range(oSheet.Cells(2 + syclass - 15, 2), oSheet.Cells(4 + syclass + (maks_period * 2 - 1) - 15, 4)).HorizontalAlignment = Constants.xlCenter
-                    oSheet.Range(oSheet.Cells(2 + syclass - 15, 3), oSheet.Cells(4 + syclass + (maks_period * 2 - 1), banyak_hari + 4)).HorizontalAlignment = Constants.xlCenter
-                    oSheet.Range(oSheet.Cells(2 + syclass - 15, 5), oSheet.Cells(4 + syclass + (maks_period * 2 - 1), banyak_hari + 4)).Font.Size = 9
+                    oSheet.Range(oSheet.Cells(2 + syclass - 15, 3), oSheet.Cells(4 + syclass + (maks_period * 2 - 1) - 15, banyak_hari + 4)).HorizontalAlignment = Constants.xlCenter
+                    oSheet.Range(oSheet.Cells(2 + syclass - 15, 5), oSheet.Cells(4 + syclass + (maks_period * 2 - 1) - 15, banyak_hari + 4)).Font.Size = 9
                 Next
                 oSheet.Range(oSheet.Cells(4, 4), oSheet.Cells(4, 3)).ColumnWidth = 12
                 oSheet.Range(oSheet.Cells(1, 1), oSheet.Cells(1, 1)).ColumnWidth = 2

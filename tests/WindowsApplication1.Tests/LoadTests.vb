@@ -58,7 +58,8 @@ Public Class LoadTests
         OpenFile(form, Nothing)
 
         Dim summary As String = form.RichTextBox1.Text
-        Assert.StartsWith(" File XML NOT FOUND  !", summary)
+        Assert.StartsWith("    error !", summary)
+        Assert.Contains(" File XML NOT FOUND  !", summary)
         Assert.Contains("Try Again", summary)
         Assert.DoesNotContain("R O O MS", summary)
         Assert.Equal(0, form.ProgressBar1.Value)

@@ -3,9 +3,6 @@ Public Class StartTests
 
     <Fact>
     Public Sub MainFormShowsProcessorIdRegistrationAndManual()
-        ' Form1_Load leaves its readers open: an earlier test's form may still hold the files.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
         File.WriteAllText(Path.Combine(Application.StartupPath, "name.es"), "Ann Example")
         File.WriteAllText(Path.Combine(Application.StartupPath, "school.es"), "North School")
         File.WriteAllText(Path.Combine(Application.StartupPath, "yourid.es"), "ID-4711")
