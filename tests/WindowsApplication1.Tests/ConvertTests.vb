@@ -62,7 +62,7 @@ Public Class ConvertTests
     End Sub
 
     <Fact>
-    Public Sub ClassScheduleShowsALessonInEachOfItsFiveClasses()
+    Public Sub ClassScheduleShowsALessonInItsFifthClassSlot()
         Dim form As Form1 = Converted(file:=SampleWith("classids=""CLAS000000000002"" subjectid", "classids=""CLAS000000000003,CLAS000000000004,CLAS000000000005,CLAS000000000001,CLAS000000000002"" subjectid"))
 
         Assert.Equal("Mathematics", Sheet(form, "Class Schedule ").Cells(33, 7).Value)
