@@ -227,7 +227,6 @@ Partial Public Class Form1
                     End If
                     Label3.Text = "9 %"
                 End If
-100:
             Next
             ' banyak_hari - 1 days are laid out, the first named name_day(2), and each takes
             ' maks_period columns from column i * maks_period + 2. Period labels run 0 to
@@ -409,7 +408,6 @@ Partial Public Class Form1
                         Jadwal_mapel(kelasnya5 + 5, selljamke + 0) = card_mapel_short(i)
                     End If
                 End If
-200:
             Next
             For i = 0 To banyak_hari - 2
                 Jadwal_mapel(3, (i * maks_period) + 2) = name_day(i + 2)
@@ -1486,7 +1484,6 @@ Partial Public Class Form1
             End If
 
             '15 - Horizontal GuruRuang Hor kck
-11000:
             ' Final sheet: the subject row is 2i + 6 and the teacher row is 2i + 7 for each class.
             ' It is built whenever p = 0, including the short-mode path.
             ReDim n(500, 1000)
@@ -1566,8 +1563,6 @@ labelpengakhiran:
             ' Both the normal path and the p = 1 shortcut reach this point, so Form2 appears
             ' either way.
             Form2.Show()
-1111:
-1200:
 
             GoTo labelpengakhiranberhasil
         Catch
