@@ -685,8 +685,7 @@ Partial Public Class Form1
                     statistik(urutan + 4, 3) = nama_guru(w)
                     statistik(urutan + 4, 4) = lesson_kelas_nourut(y)
                     statistik(urutan + 4, 5) = lesson_kelas_gabung(y)
-                    stat_mapel = lesson_mapel(y)
-                    statistik(urutan + 4, 6) = stat_mapel
+                    statistik(urutan + 4, 6) = lesson_mapel(y)
                     statistik(urutan + 4, 7) = lesson_period_percard(y)
                     statistik(urutan + 4, 8) = lesson_period_perweek(y)
                     ' Each counted lesson adds a tenth of its periodsperweek. For example, lessons

@@ -281,7 +281,6 @@ Partial Public Class Form1
     Dim total
     Dim baris_awalguru
     Dim banyak_baris_guru
-    Dim stat_mapel
     ''' <summary>
     ''' Each of these seven arrays has 1001 by 1001 Object slots, about 1,002,001 references. At 8
     ''' bytes a reference in a 64-bit process that is about 8 MB each, or about 56 MB in all,
