@@ -72,60 +72,59 @@ Partial Public Class Form1
         End If
 
         ' The help text is appended to isi_text with +=. isi_text must be empty before this point,
-        ' or the text appears twice. Chr(13) + Chr(10) is a CR LF pair, giving one line break per
-        ' entry.
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += "             Asc to Excel Converter " + Chr(13) + Chr(10)
-        isi_text += "------------------------------------------------------" + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += "          MANUAL USE" + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 1. Open the lesson schedule using the aSc time tables application. Asc to Excel App Version 2013 or later, previous versions of aSc Timetables are not supported " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 2. In aSc Timetables Export the schedule to XML. Click File, Export, select aSc Timetables XML Database.   " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 3. Open the XML file with this Asc to Excel, click Load, find the XML formatted file earlier. What it reads is an XML file, not * .roz file   " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 4. Click convert to start the conversion. It may take a few minutes depending on the speed of your computer. The conversion process runs on your Microsoft Excel. " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += "              MENU " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 1. Click Load ! to open the XML file to be converted  " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 2. Use Space ,Schedule with spaces , to give the schedule a space . Space to separate teacher - subject , teacher - room    " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 3. Fast Mode schedule, fast conversion  , teacher pocket schedule and Teacher Pocket Schedule - Maple. Pocket teacher's schedule options and Teacher's Pocket Schedule on compact mode. In this non-compact mode, it takes more time .  " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 4. Pocket schedule, is  More completee. Pocket teacher's schedule options and Teacher's Pocket Schedule on Fast mode. In this non-compact mode, it takes more time .  " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += "    " + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += "    Note :" + Chr(13) + Chr(10)
-        isi_text += " 1. Your aSc Timetables application must be registered in order to export the full aSc schedule to XML. If not registered, export is limited to 10 only.   " + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += " 2. On your computer is installed Microsoft Excel 2003 or later and the status is activated (activated). If Office is not activated, the conversion process will stop. If you have problems with Microsoft office, you can also use WPS Office which can be free." + Chr(13) + Chr(10)
-        isi_text += " " + Chr(13) + Chr(10)
-        isi_text += " 3. If you use windows 7, .net Framework quite widely used, most likely already installed on your computer. If not, please download from Microsoft and install the framework. On Windows 8 and Windows 10 OS, no additional installation is not require not . " + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += "     Limitation  :" + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += " 1. 60 Class   " + Chr(13) + Chr(10)
-        isi_text += " 2. !50 teacher " + Chr(13) + Chr(10)
-        isi_text += " 3. Max work on 10 days ceycles aSc Timetables system" + Chr(13) + Chr(10)
-        isi_text += " 4. 2500  Lessons " + Chr(13) + Chr(10)
-        isi_text += " 5. Uses aSc Timetables with ASCII, language non  ASCI, Arabic, Chinese etc not supported ." + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += " more specification schedule may be must  upgrade your software. " + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += "   Troubleshooting : " + Chr(13) + Chr(10)
-        isi_text += "  Users who have difficulty using it can send a schedule to help convert it. Send to email :  contact@asctoexcel.example " + Chr(13) + Chr(10)
-        isi_text += "  " + Chr(13) + Chr(10)
-        isi_text += "    More information : : " + Chr(13) + Chr(10)
-        isi_text += " http:\\ www.author-site.example " + Chr(13) + Chr(10)
-        isi_text += " https:\\www.asctoexcel.example " + Chr(13) + Chr(10)
-        isi_text += " https:\\ www.youtube.com/watch?v=iDjsSqokEwY " + Chr(13) + Chr(10)
+        ' or the text appears twice. vbCrLf gives one line break per entry.
+        isi_text += "  " + vbCrLf
+        isi_text += "             Asc to Excel Converter " + vbCrLf
+        isi_text += "------------------------------------------------------" + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += "          MANUAL USE" + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 1. Open the lesson schedule using the aSc time tables application. Asc to Excel App Version 2013 or later, previous versions of aSc Timetables are not supported " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 2. In aSc Timetables Export the schedule to XML. Click File, Export, select aSc Timetables XML Database.   " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 3. Open the XML file with this Asc to Excel, click Load, find the XML formatted file earlier. What it reads is an XML file, not * .roz file   " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 4. Click convert to start the conversion. It may take a few minutes depending on the speed of your computer. The conversion process runs on your Microsoft Excel. " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += "              MENU " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 1. Click Load ! to open the XML file to be converted  " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 2. Use Space ,Schedule with spaces , to give the schedule a space . Space to separate teacher - subject , teacher - room    " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 3. Fast Mode schedule, fast conversion  , teacher pocket schedule and Teacher Pocket Schedule - Maple. Pocket teacher's schedule options and Teacher's Pocket Schedule on compact mode. In this non-compact mode, it takes more time .  " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 4. Pocket schedule, is  More completee. Pocket teacher's schedule options and Teacher's Pocket Schedule on Fast mode. In this non-compact mode, it takes more time .  " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += "    " + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += "    Note :" + vbCrLf
+        isi_text += " 1. Your aSc Timetables application must be registered in order to export the full aSc schedule to XML. If not registered, export is limited to 10 only.   " + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += " 2. On your computer is installed Microsoft Excel 2003 or later and the status is activated (activated). If Office is not activated, the conversion process will stop. If you have problems with Microsoft office, you can also use WPS Office which can be free." + vbCrLf
+        isi_text += " " + vbCrLf
+        isi_text += " 3. If you use windows 7, .net Framework quite widely used, most likely already installed on your computer. If not, please download from Microsoft and install the framework. On Windows 8 and Windows 10 OS, no additional installation is not require not . " + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += "     Limitation  :" + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += " 1. 60 Class   " + vbCrLf
+        isi_text += " 2. !50 teacher " + vbCrLf
+        isi_text += " 3. Max work on 10 days ceycles aSc Timetables system" + vbCrLf
+        isi_text += " 4. 2500  Lessons " + vbCrLf
+        isi_text += " 5. Uses aSc Timetables with ASCII, language non  ASCI, Arabic, Chinese etc not supported ." + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += " more specification schedule may be must  upgrade your software. " + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += "   Troubleshooting : " + vbCrLf
+        isi_text += "  Users who have difficulty using it can send a schedule to help convert it. Send to email :  contact@asctoexcel.example " + vbCrLf
+        isi_text += "  " + vbCrLf
+        isi_text += "    More information : : " + vbCrLf
+        isi_text += " http:\\ www.author-site.example " + vbCrLf
+        isi_text += " https:\\www.asctoexcel.example " + vbCrLf
+        isi_text += " https:\\ www.youtube.com/watch?v=iDjsSqokEwY " + vbCrLf
 
         ' The help text is assigned in one step after it is fully built, so the RichTextBox
         ' updates only once.
