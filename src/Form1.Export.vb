@@ -8,12 +8,11 @@ Partial Public Class Form1
 
             Dim syclass As Object
             Dim lihatguru As Object
-            Dim o, p As Object
+            Dim tanpa_jadwal_perguru, tanpa_jadwal_perguru2 As Object
             Dim c As Object
             Dim b, m As Integer
-            ' d, f and n hold the two-rows-per-class grids, e and g their transposes, h the
-            ' vertical subject grid and k the per-class blocks. Each is ReDim'd just before use.
-            Dim d(,), e(,), f(,), g(,), h(,), k(,), n(,) As Object
+            ' Each of these grids is ReDim'd just before use.
+            Dim jadwal_guru_ruang(,), jadwal_guru_ruang_vert(,), jadwal_guru_mapel_ruang(,), jadwal_guru_mapel_ruang_vert(,), jadwal_mapel_vert(,), jadwal_perkelas(,), jadwal_mapel_guru(,) As Object
             Dim jadwal_perguru(,), jadwal_perguru2(,) As Object
             warnai = 0
             ' The option flags are 0/1 integers read throughout the method. garisnya is always 1
@@ -32,14 +31,14 @@ Partial Public Class Form1
             If RadioButton1.Checked Then
                 moderingkas = 1
             End If
-            o = 0
+            tanpa_jadwal_perguru = 0
             If RadioButton2.Checked Then
-                o = 1
+                tanpa_jadwal_perguru = 1
                 moderingkas = 0
             End If
-            p = 0
+            tanpa_jadwal_perguru2 = 0
             If RadioButton3.Checked Then
-                p = 1
+                tanpa_jadwal_perguru2 = 1
                 moderingkas = 0
             End If
 
@@ -654,21 +653,21 @@ Partial Public Class Form1
             oSheet.Range(oSheet.Cells(5, 5), oSheet.Cells(6 + banyak_guru, 3 + (banyak_hari * maks_period) - (maks_period - 1))).HorizontalAlignment = Constants.xlCenter
             ProgressBar2.Value = 50
             '''''4 - VERTICAL
-            ReDim d(500, 1000)
+            ReDim jadwal_guru_ruang(500, 1000)
             ' There are two rows per class: row 2i + 6 holds the teacher text and row 2i + 7 the
             ' room text, with the class name in column 0 of the first row.
             For i = 0 To banyak_kelas - 1
-                d((i * 2) + 6, 0) = kelas(i)
-                d((i * 2) + 6, 1) = "Teacher"
-                d((i * 2) + 7, 1) = "Room "
+                jadwal_guru_ruang((i * 2) + 6, 0) = kelas(i)
+                jadwal_guru_ruang((i * 2) + 6, 1) = "Teacher"
+                jadwal_guru_ruang((i * 2) + 7, 1) = "Room "
             Next
             For i = 0 To banyak_hari - 2
-                d(3, (i * maks_period) + 2) = name_day(i + 2)
+                jadwal_guru_ruang(3, (i * maks_period) + 2) = name_day(i + 2)
                 For t = 1 To maks_period
-                    If zero_period = 1 Then d(4, t + (i * maks_period) + 1) = t - 1
-                    If zero_period = 0 Then d(4, t + (i * maks_period) + 1) = t
-                    If zero_period = 1 Then d(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
-                    If zero_period = 0 Then d(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
+                    If zero_period = 1 Then jadwal_guru_ruang(4, t + (i * maks_period) + 1) = t - 1
+                    If zero_period = 0 Then jadwal_guru_ruang(4, t + (i * maks_period) + 1) = t
+                    If zero_period = 1 Then jadwal_guru_ruang(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
+                    If zero_period = 0 Then jadwal_guru_ruang(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
 
                 Next
             Next
@@ -678,8 +677,8 @@ Partial Public Class Form1
                 For m = 0 To (banyak_hari - 1) * maks_period
                     ' This copies class b's row from the single-row grids into its pair of rows.
                     ' It must run after Jadwal_guru and jadwalruang are filled.
-                    d((b * 2) + 6, m + 2) = Jadwal_guru(b + 6, m + 2)
-                    d(((b * 2) + 1) + 6, m + 2) = jadwalruang(b + 6, m + 2)
+                    jadwal_guru_ruang((b * 2) + 6, m + 2) = Jadwal_guru(b + 6, m + 2)
+                    jadwal_guru_ruang(((b * 2) + 1) + 6, m + 2) = jadwalruang(b + 6, m + 2)
 
                 Next
             Next
@@ -692,9 +691,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                d((banyak_kelas * 2) + 7, 1) = "GURU"
-                d(ad + (banyak_kelas * 2) + 7, kolom + 2) = nama_guru(i)
-                d(ad + (banyak_kelas * 2) + 7, kolom + 1) = namashort(i)
+                jadwal_guru_ruang((banyak_kelas * 2) + 7, 1) = "GURU"
+                jadwal_guru_ruang(ad + (banyak_kelas * 2) + 7, kolom + 2) = nama_guru(i)
+                jadwal_guru_ruang(ad + (banyak_kelas * 2) + 7, kolom + 1) = namashort(i)
             Next
             kolom = 0
             ad = 0
@@ -705,9 +704,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                d((banyak_kelas * 2) + 7 + 22, 1) = "Subject"
-                d(ad + (banyak_kelas * 2) + 7 + 22, kolom + 1) = mapelshort(i)
-                d(ad + (banyak_kelas * 2) + 7 + 22, kolom + 2) = nama_mapel(i)
+                jadwal_guru_ruang((banyak_kelas * 2) + 7 + 22, 1) = "Subject"
+                jadwal_guru_ruang(ad + (banyak_kelas * 2) + 7 + 22, kolom + 1) = mapelshort(i)
+                jadwal_guru_ruang(ad + (banyak_kelas * 2) + 7 + 22, kolom + 2) = nama_mapel(i)
             Next
             oWB.Worksheets.Add()
             oSheet = oWB.ActiveSheet
@@ -715,7 +714,7 @@ Partial Public Class Form1
             oXL.UserControl = True
             oSheet.Name = "Teacher-Room  HOR"
 
-            oSheet.Range("A1", "ea499").Value = d
+            oSheet.Range("A1", "ea499").Value = jadwal_guru_ruang
             oSheet.Cells(2, 1).Value = " Teacher-Room "
 
             If garisnya = 1 Then
@@ -766,25 +765,25 @@ Partial Public Class Form1
 
             Label3.Text = "57 %"
             '2 - Horizontal --------------------------------------------------------
-            ReDim f(500, 1000)
+            ReDim jadwal_guru_mapel_ruang(500, 1000)
             For i = 0 To banyak_kelas - 1
-                f((i * 2) + 6, 0) = kelas(i)
-                f((i * 2) + 6, 1) = "Teacher"
-                f((i * 2) + 7, 1) = "Rroom "
+                jadwal_guru_mapel_ruang((i * 2) + 6, 0) = kelas(i)
+                jadwal_guru_mapel_ruang((i * 2) + 6, 1) = "Teacher"
+                jadwal_guru_mapel_ruang((i * 2) + 7, 1) = "Rroom "
             Next
             For i = 0 To banyak_hari - 2
-                f(3, (i * maks_period) + 2) = name_day(i + 2)
+                jadwal_guru_mapel_ruang(3, (i * maks_period) + 2) = name_day(i + 2)
                 For t = 1 To maks_period
-                    If zero_period = 1 Then f(4, t + (i * maks_period) + 1) = t - 1
-                    If zero_period = 0 Then f(4, t + (i * maks_period) + 1) = t
-                    If zero_period = 1 Then f(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
-                    If zero_period = 0 Then f(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
+                    If zero_period = 1 Then jadwal_guru_mapel_ruang(4, t + (i * maks_period) + 1) = t - 1
+                    If zero_period = 0 Then jadwal_guru_mapel_ruang(4, t + (i * maks_period) + 1) = t
+                    If zero_period = 1 Then jadwal_guru_mapel_ruang(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
+                    If zero_period = 0 Then jadwal_guru_mapel_ruang(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
                 Next
             Next
             For b = 0 To banyak_kelas - 1
                 For m = 0 To (banyak_hari - 1) * maks_period
-                    f((b * 2) + 6, m + 2) = JadwalGuruMapel(b + 6, m + 2)
-                    f(((b * 2) + 1) + 6, m + 2) = jadwalruang(b + 6, m + 2)
+                    jadwal_guru_mapel_ruang((b * 2) + 6, m + 2) = JadwalGuruMapel(b + 6, m + 2)
+                    jadwal_guru_mapel_ruang(((b * 2) + 1) + 6, m + 2) = jadwalruang(b + 6, m + 2)
                 Next
             Next
 
@@ -797,9 +796,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                f((banyak_kelas * 2) + 7, 1) = "GURU"
-                f(ad + (banyak_kelas * 2) + 7, kolom + 2) = nama_guru(i)
-                f(ad + (banyak_kelas * 2) + 7, kolom + 1) = namashort(i)
+                jadwal_guru_mapel_ruang((banyak_kelas * 2) + 7, 1) = "GURU"
+                jadwal_guru_mapel_ruang(ad + (banyak_kelas * 2) + 7, kolom + 2) = nama_guru(i)
+                jadwal_guru_mapel_ruang(ad + (banyak_kelas * 2) + 7, kolom + 1) = namashort(i)
             Next
 
             kolom = 0
@@ -811,9 +810,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                f((banyak_kelas * 2) + 7 + 22, 1) = "List of Subject"
-                f(ad + (banyak_kelas * 2) + 7 + 22, kolom + 1) = mapelshort(i)
-                f(ad + (banyak_kelas * 2) + 7 + 22, kolom + 2) = nama_mapel(i)
+                jadwal_guru_mapel_ruang((banyak_kelas * 2) + 7 + 22, 1) = "List of Subject"
+                jadwal_guru_mapel_ruang(ad + (banyak_kelas * 2) + 7 + 22, kolom + 1) = mapelshort(i)
+                jadwal_guru_mapel_ruang(ad + (banyak_kelas * 2) + 7 + 22, kolom + 2) = nama_mapel(i)
             Next
             ProgressBar1.Value = 60
             Label3.Text = "60 %"
@@ -971,10 +970,10 @@ Partial Public Class Form1
             '- Mapel Vertikal
             Label3.Text = "67 %"
             ProgressBar1.Value = 67
-            ReDim h(500, 1000)
+            ReDim jadwal_mapel_vert(500, 1000)
             For m = 0 To banyak_kelas - 1 + 6
                 For b = 0 To (banyak_hari - 1) * maks_period + 6
-                    h(b + 4, m) = Jadwal_mapel(m, b)
+                    jadwal_mapel_vert(b + 4, m) = Jadwal_mapel(m, b)
                 Next
             Next
 
@@ -986,9 +985,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                h(maks_period * (banyak_hari - 1) + 8, 3) = "Teacher"
-                h(ad + maks_period * (banyak_hari - 1) + 8, kolom + 3) = namashort(i)
-                h(ad + maks_period * (banyak_hari - 1) + 8, kolom + 4) = nama_guru(i)
+                jadwal_mapel_vert(maks_period * (banyak_hari - 1) + 8, 3) = "Teacher"
+                jadwal_mapel_vert(ad + maks_period * (banyak_hari - 1) + 8, kolom + 3) = namashort(i)
+                jadwal_mapel_vert(ad + maks_period * (banyak_hari - 1) + 8, kolom + 4) = nama_guru(i)
             Next
             kolom = 0
             ad = 0
@@ -998,9 +997,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                h(maks_period * (banyak_hari - 1) + 22 + 8, 3) = "Suubject"
-                h(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 3) = mapelshort(i)
-                h(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 4) = nama_mapel(i)
+                jadwal_mapel_vert(maks_period * (banyak_hari - 1) + 22 + 8, 3) = "Suubject"
+                jadwal_mapel_vert(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 3) = mapelshort(i)
+                jadwal_mapel_vert(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 4) = nama_mapel(i)
             Next
             Label3.Text = "68 %"
             ProgressBar1.Value = 68
@@ -1012,7 +1011,7 @@ Partial Public Class Form1
 
             ' This sheet is written only as far as column DA (105), so it holds every class column
             ' only while banyak_kelas + 6 is at most 105.
-            oSheet.Range("A1", "da499").Value = h
+            oSheet.Range("A1", "da499").Value = jadwal_mapel_vert
             If garisnya = 1 Then
                 oRng = oSheet.range(oSheet.Cells(5, 4), oSheet.Cells(6 + (banyak_hari * maks_period) - (maks_period - 1), banyak_kelas + 6))
                 beri_garis(oRng)
@@ -1028,12 +1027,12 @@ Partial Public Class Form1
             oSheet.Range(oSheet.Cells(5, 4), oSheet.Cells(6, banyak_kelas - 1 + 7)).interior.colorindex = 36
             oSheet.Range(oSheet.Cells(7, 4), oSheet.Cells((6 + (banyak_hari * maks_period) - (maks_period - 1)), 7)).HorizontalAlignment = Constants.xlCenter
             '- Teacher - Room VERTIKAL
-            ReDim e(1000, 1000)
+            ReDim jadwal_guru_ruang_vert(1000, 1000)
             ' m must reach 2 * banyak_kelas + 5 so that the room row of the last class is carried
             ' into the transpose.
             For m = 0 To (banyak_kelas - 1) * 2 + 7
                 For b = 0 To (banyak_hari - 1) * maks_period + 6
-                    e(b + 4, m) = d(m, b)
+                    jadwal_guru_ruang_vert(b + 4, m) = jadwal_guru_ruang(m, b)
                 Next
             Next
 
@@ -1045,9 +1044,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                e(maks_period * (banyak_hari - 1) + 8, 3) = "Teacher"
-                e(ad + maks_period * (banyak_hari - 1) + 8, kolom + 3) = namashort(i)
-                e(ad + maks_period * (banyak_hari - 1) + 8, kolom + 4) = nama_guru(i)
+                jadwal_guru_ruang_vert(maks_period * (banyak_hari - 1) + 8, 3) = "Teacher"
+                jadwal_guru_ruang_vert(ad + maks_period * (banyak_hari - 1) + 8, kolom + 3) = namashort(i)
+                jadwal_guru_ruang_vert(ad + maks_period * (banyak_hari - 1) + 8, kolom + 4) = nama_guru(i)
             Next
             kolom = 0
             ad = 0
@@ -1057,9 +1056,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                e(maks_period * (banyak_hari - 1) + 22 + 8, 3) = "SUBJECTS"
-                e(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 3) = mapelshort(i)
-                e(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 4) = nama_mapel(i)
+                jadwal_guru_ruang_vert(maks_period * (banyak_hari - 1) + 22 + 8, 3) = "SUBJECTS"
+                jadwal_guru_ruang_vert(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 3) = mapelshort(i)
+                jadwal_guru_ruang_vert(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 4) = nama_mapel(i)
             Next
             Label3.Text = "69 %"
             ProgressBar1.Value = 69
@@ -1071,7 +1070,7 @@ Partial Public Class Form1
 
             ' Written only to column DA (105). With two columns per class, every class fits only
             ' while 2 * banyak_kelas + 6 is at most 105.
-            oSheet.Range("A1", "da499").Value = e
+            oSheet.Range("A1", "da499").Value = jadwal_guru_ruang_vert
             oSheet.Cells(2, 4).Value = "teacher Room"
             If garisnya = 1 Then
                 oRng = oSheet.range(oSheet.Cells(5, 4), oSheet.Cells(6 + (banyak_hari * maks_period) - (maks_period - 1), ((banyak_kelas) * 2) + 6))
@@ -1087,8 +1086,9 @@ Partial Public Class Form1
                 oSheet.Range(oSheet.Cells(((i * maks_period) + 7), 4), oSheet.Cells(((i * maks_period) + 7) + maks_period - 1, 4)).Merge()
                 oSheet.Range(oSheet.Cells(((i * maks_period) + 7), 4), oSheet.Cells(((i * maks_period) + 7) + maks_period - 1, 4)).VerticalAlignment = Constants.xlCenter
             Next
-            ' Each class header covers its two columns. The class name from d(2i + 6, 0) ends up
-            ' at sheet row 5, column 2i + 7, and is merged with column 2i + 8.
+            ' Each class header covers its two columns. The class name from
+            ' jadwal_guru_ruang(2i + 6, 0) ends up at sheet row 5, column 2i + 7, and is merged with
+            ' column 2i + 8.
             For i = 0 To banyak_kelas - 1
                 oSheet.Range(oSheet.Cells(5, (i * 2) + 7), oSheet.Cells(5, (i * 2) + 8)).Merge()
                 oSheet.Range(oSheet.Cells(5, (i * 2) + 7), oSheet.Cells(5, (i * 2) + 8)).HorizontalAlignment = Constants.xlCenter
@@ -1098,12 +1098,12 @@ Partial Public Class Form1
 
             oSheet.Range(oSheet.Cells(7, 4), oSheet.Cells((6 + (banyak_hari * maks_period) - (maks_period - 1)), 7)).HorizontalAlignment = Constants.xlCenter
             '- Teach - Subject - RomHor
-            ReDim g(1000, 1000)
-            ' Same transpose as e from d: f(m, b) becomes g(b + 4, m), so the two rows per class
-            ' become two columns.
+            ReDim jadwal_guru_mapel_ruang_vert(1000, 1000)
+            ' Same transpose as for the teacher-room grid: cell (m, b) becomes (b + 4, m), so the two
+            ' rows per class become two columns.
             For m = 0 To (banyak_kelas - 1) * 2 + 7
                 For b = 0 To (banyak_hari - 1) * maks_period + 6
-                    g(b + 4, m) = f(m, b)
+                    jadwal_guru_mapel_ruang_vert(b + 4, m) = jadwal_guru_mapel_ruang(m, b)
                 Next
             Next
             kolom = 0
@@ -1114,9 +1114,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                g(maks_period * (banyak_hari - 1) + 8, 3) = "Teacher"
-                g(ad + maks_period * (banyak_hari - 1) + 8, kolom + 3) = namashort(i)
-                g(ad + maks_period * (banyak_hari - 1) + 8, kolom + 4) = nama_guru(i)
+                jadwal_guru_mapel_ruang_vert(maks_period * (banyak_hari - 1) + 8, 3) = "Teacher"
+                jadwal_guru_mapel_ruang_vert(ad + maks_period * (banyak_hari - 1) + 8, kolom + 3) = namashort(i)
+                jadwal_guru_mapel_ruang_vert(ad + maks_period * (banyak_hari - 1) + 8, kolom + 4) = nama_guru(i)
             Next
             kolom = 0
             ad = 0
@@ -1126,9 +1126,9 @@ Partial Public Class Form1
                     ad = 1
                     kolom = kolom + 6
                 End If
-                g(maks_period * (banyak_hari - 1) + 22 + 8, 3) = "Subject"
-                g(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 3) = mapelshort(i)
-                g(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 4) = nama_mapel(i)
+                jadwal_guru_mapel_ruang_vert(maks_period * (banyak_hari - 1) + 22 + 8, 3) = "Subject"
+                jadwal_guru_mapel_ruang_vert(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 3) = mapelshort(i)
+                jadwal_guru_mapel_ruang_vert(ad + maks_period * (banyak_hari - 1) + 22 + 8, kolom + 4) = nama_mapel(i)
             Next
             Label3.Text = "70 %"
             ProgressBar1.Value = 70
@@ -1138,7 +1138,7 @@ Partial Public Class Form1
             oXL.UserControl = True
             oSheet.Name = "Teach-Subj-Room HOR"
 
-            oSheet.Range("A1", "ea499").Value = f
+            oSheet.Range("A1", "ea499").Value = jadwal_guru_mapel_ruang
             oSheet.Cells(2, 1).Value = "Teach-Subj-Room"
             If garisnya = 1 Then
                 oRng = oSheet.range(oSheet.Cells(4, 1), oSheet.Cells(((banyak_kelas) * 2) + 6, 1 + (banyak_hari * maks_period) - (maks_period - 1)))
@@ -1179,7 +1179,7 @@ Partial Public Class Form1
             oXL.UserControl = True
             oSheet.Name = "teacher-Subject-Room VERT"
 
-            oSheet.Range("A1", "da499").Value = g
+            oSheet.Range("A1", "da499").Value = jadwal_guru_mapel_ruang_vert
             If garisnya = 1 Then
                 oRng = oSheet.range(oSheet.Cells(5, 4), oSheet.Cells(6 + (banyak_hari * maks_period) - (maks_period - 1), ((banyak_kelas) * 2) + 6))
                 beri_garis(oRng)
@@ -1208,7 +1208,7 @@ Partial Public Class Form1
                 ' per-teacher sheet and continues with the final sheet.
                 Label3.Text = "75 %"
                 ProgressBar1.Value = 75
-                ReDim k(3000, 5000)
+                ReDim jadwal_perkelas(3000, 5000)
                 c = 0
                 For ir = 0 To banyak_kelas - 1
                     ' Each class block is maks_period + 10 rows tall. c is advanced before use, so
@@ -1216,21 +1216,21 @@ Partial Public Class Form1
                     ' the title, c the class name, c + 2 the day names, c + 3 the column heads,
                     ' and period i is at row i + 3 + c.
                     c = (maks_period + 10) + c
-                    k((c - 1), 4) = " Class Schedule "
-                    k(c, 4) = " Class  : " & kelas(ir)
-                    k(c + 2, 4) = "Day"
-                    k(c + 3, 2) = "Num."
-                    k(c + 3, 3) = "Time"
+                    jadwal_perkelas((c - 1), 4) = " Class Schedule "
+                    jadwal_perkelas(c, 4) = " Class  : " & kelas(ir)
+                    jadwal_perkelas(c + 2, 4) = "Day"
+                    jadwal_perkelas(c + 3, 2) = "Num."
+                    jadwal_perkelas(c + 3, 3) = "Time"
                     For i = 0 To banyak_hari - 2
-                        k(c + 2, (i + 4)) = name_day(i + 2)
+                        jadwal_perkelas(c + 2, (i + 4)) = name_day(i + 2)
                     Next
                     For i = 1 To maks_period
-                        If zero_period = 1 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
-                        If zero_period = 0 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
-                        If zero_period = 1 Then k(i + 3 + c, 2) = (i - 1)
-                        If zero_period = 0 Then k(i + 3 + c, 2) = i
-                        If zero_period = 1 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
-                        If zero_period = 0 Then k(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 1 Then jadwal_perkelas(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 0 Then jadwal_perkelas(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 1 Then jadwal_perkelas(i + 3 + c, 2) = (i - 1)
+                        If zero_period = 0 Then jadwal_perkelas(i + 3 + c, 2) = i
+                        If zero_period = 1 Then jadwal_perkelas(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
+                        If zero_period = 0 Then jadwal_perkelas(i + 3 + c, 3) = periodstart(i - 1) & " - " & periodend(i - 1)
                     Next
                     For i = 0 To banyak_card - 1
                         If card_urut_kelas1(i) = ir + 1 Then
@@ -1240,28 +1240,28 @@ Partial Public Class Form1
                             ' zero_period = 1) and column d + 3, so day 1 sits under name_day(2)
                             ' in column 4. When two cards share a slot, the later class-slot pass
                             ' overwrites the earlier.
-                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            jadwal_perkelas(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                     For i = 0 To banyak_card - 1
                         If card_urut_kelas2(i) = ir + 1 Then
                             If zero_period = 1 Then selljamke = card_Period(i) + 1
                             If zero_period = 0 Then selljamke = card_Period(i)
-                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            jadwal_perkelas(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                     For i = 0 To banyak_card - 1
                         If card_urut_kelas3(i) = ir + 1 Then
                             If zero_period = 1 Then selljamke = card_Period(i) + 1
                             If zero_period = 0 Then selljamke = card_Period(i)
-                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            jadwal_perkelas(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                     For i = 0 To banyak_card - 1
                         If card_urut_kelas4(i) = ir + 1 Or card_urut_kelas5(i) = ir + 1 Then
                             If zero_period = 1 Then selljamke = card_Period(i) + 1
                             If zero_period = 0 Then selljamke = card_Period(i)
-                            k(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
+                            jadwal_perkelas(selljamke + 3 + c, card_day_urut(i) + 3) = card_mapel(i)
                         End If
                     Next
                 Next
@@ -1273,10 +1273,10 @@ Partial Public Class Form1
                 oXL.UserControl = True
                 oSheet.Name = "Class Schedule "
 
-                oSheet.Range("A1", "ea1499").Value = k
+                oSheet.Range("A1", "ea1499").Value = jadwal_perkelas
                 c = 0
-                ' Block formatting uses the same maks_period + 10 stride as the fill of k, so the
-                ' two loops must change together.
+                ' Block formatting uses the same maks_period + 10 stride as the fill of
+                ' jadwal_perkelas, so the two loops must change together.
                 For ir = 0 To banyak_kelas - 1
                     ' Cell A1 carries the progress percentage while blocks are formatted.
                     oSheet.Cells(1, 1).Value = (ir / (banyak_kelas - 1)) * 100
@@ -1293,9 +1293,9 @@ Partial Public Class Form1
                     oSheet.Range(oSheet.Cells(2 + c, 3), oSheet.Cells(3 + c + maks_period, 4)).HorizontalAlignment = Constants.xlCenter
                     oSheet.Range(oSheet.Cells(2 + c, 5), oSheet.Cells(4 + c + maks_period, banyak_hari + 4)).Font.Size = 9
                 Next
-                ' o = 1 leaves out only the per-teacher sheet; the next sheet still follows unless
-                ' p = 1.
-                If o = 1 Then
+                ' tanpa_jadwal_perguru = 1 leaves out only the per-teacher sheet; the next sheet still
+                ' follows unless tanpa_jadwal_perguru2 = 1.
+                If tanpa_jadwal_perguru = 1 Then
 
                 Else
 
@@ -1368,9 +1368,10 @@ Partial Public Class Form1
                     oSheet.Cells(1, 2).Value = " "
                 End If
                 '14 - Horizontal JadwaldanRuang
-                If p = 1 Then GoTo labelpengakhiran
-                ' Reached only when p = 0. p = 1 jumps straight to the finish, leaving out both
-                ' this sheet and the final one, and DisplayAlerts is never set.
+                If tanpa_jadwal_perguru2 = 1 Then GoTo labelpengakhiran
+                ' Reached only when tanpa_jadwal_perguru2 = 0. When it is 1 the GoTo jumps straight
+                ' to the finish, leaving out both this sheet and the final one, and DisplayAlerts is
+                ' never set.
                 ReDim jadwal_perguru2(5000, 5000)
 
                 oWB.Worksheets.Add()
@@ -1485,27 +1486,27 @@ Partial Public Class Form1
 
             '15 - Horizontal GuruRuang Hor kck
             ' Final sheet: the subject row is 2i + 6 and the teacher row is 2i + 7 for each class.
-            ' It is built whenever p = 0, including the short-mode path.
-            ReDim n(500, 1000)
+            ' It is built whenever tanpa_jadwal_perguru2 = 0, including the short-mode path.
+            ReDim jadwal_mapel_guru(500, 1000)
             For i = 0 To banyak_kelas - 1
-                n((i * 2) + 6, 0) = kelas(i)
-                n((i * 2) + 6, 1) = "Subect"
-                n((i * 2) + 7, 1) = "Teacher"
+                jadwal_mapel_guru((i * 2) + 6, 0) = kelas(i)
+                jadwal_mapel_guru((i * 2) + 6, 1) = "Subect"
+                jadwal_mapel_guru((i * 2) + 7, 1) = "Teacher"
             Next
             For i = 0 To banyak_hari - 2
-                n(3, (i * maks_period) + 2) = name_day(i + 2)
+                jadwal_mapel_guru(3, (i * maks_period) + 2) = name_day(i + 2)
                 For t = 1 To maks_period
-                    If zero_period = 1 Then n(4, t + (i * maks_period) + 1) = t - 1
-                    If zero_period = 0 Then n(4, t + (i * maks_period) + 1) = t
-                    If zero_period = 1 Then n(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
-                    If zero_period = 0 Then n(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
+                    If zero_period = 1 Then jadwal_mapel_guru(4, t + (i * maks_period) + 1) = t - 1
+                    If zero_period = 0 Then jadwal_mapel_guru(4, t + (i * maks_period) + 1) = t
+                    If zero_period = 1 Then jadwal_mapel_guru(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
+                    If zero_period = 0 Then jadwal_mapel_guru(5, t + (i * maks_period) + 1) = periodstart(t - 1) & " - " & periodend(t - 1)
                 Next
             Next
 
             For b = 0 To banyak_kelas - 1
                 For m = 0 To (banyak_hari - 1) * maks_period
-                    n((b * 2) + 6, m + 2) = Jadwal_mapel(b + 6, m + 2)
-                    n(((b * 2) + 1) + 6, m + 2) = Jadwal_guru(b + 6, m + 2)
+                    jadwal_mapel_guru((b * 2) + 6, m + 2) = Jadwal_mapel(b + 6, m + 2)
+                    jadwal_mapel_guru(((b * 2) + 1) + 6, m + 2) = Jadwal_guru(b + 6, m + 2)
                 Next
             Next
 
@@ -1515,7 +1516,7 @@ Partial Public Class Form1
             oXL.UserControl = True
             oSheet.Name = "Teacher Schedule HOR"
 
-            oSheet.Range("A1", "ea499").Value = n
+            oSheet.Range("A1", "ea499").Value = jadwal_mapel_guru
             If garisnya = 1 Then
                 oRng = oSheet.range(oSheet.Cells(4, 1), oSheet.Cells((banyak_kelas * 2) + 6, 1 + (banyak_hari * maks_period) - (maks_period - 1)))
                 beri_garis(oRng)
@@ -1560,8 +1561,8 @@ labelpengakhiran:
             ProgressBar1.Value = 100
             ProgressBar2.Value = 100
             Label3.Text = "100 %"
-            ' Both the normal path and the p = 1 shortcut reach this point, so Form2 appears
-            ' either way.
+            ' Both the normal path and the tanpa_jadwal_perguru2 = 1 shortcut reach this point, so
+            ' Form2 appears either way.
             Form2.Show()
 
             GoTo labelpengakhiranberhasil
